@@ -157,7 +157,9 @@ Public Class CytaDex
     Private Sub update_dns()
         ServicePointManager.ServerCertificateValidationCallback = AddressOf RemoteCertificateValidationCallback
 
-        Dim request As HttpWebRequest = HttpWebRequest.Create("https://dynamic.name-services.com/interface.asp?Command=SetDNSHost&HostName=" & host.Text & "&Zone=" & domain.Text & "&DomainPassword=" & password.Text)
+        Dim server As String = INIClass.ReadIni(INIFILE, "settings", "server")
+        If server = "" Then server = "https://dynamic.name-services.com"
+        Dim request As HttpWebRequest = HttpWebRequest.Create(server & "/interface.asp?Command=SetDNSHost&HostName=" & host.Text & "&Zone=" & domain.Text & "&DomainPassword=" & password.Text)
 
         request.Timeout = 10000
         request.Method = "GET"
