@@ -224,6 +224,7 @@ Public Class CytaDex
                 INIClass.WriteIni(INIFILE, "settings", "minimum_onload", "")
             End If
             INIClass.WriteIni(INIFILE, "settings", "save_setting", save_setting.Checked)
+            INIFILE_LastWriteTime = My.Computer.FileSystem.GetFileInfo(INIFILE).LastWriteTime
         Catch ex As Exception
 
         End Try
