@@ -1,9 +1,7 @@
 Public Class StartTests
     <Fact>
     Public Sub FillsTheFormFromSettingsIni()
-        Using form = ShowForm("[settings]", "domain=example.com", "hostname=home",
-                              "password=" & Global.CytaDex.CytaDex.Encrypt("secret", "CHANGEME"), "updatetime=7",
-                              "run_onload=False", "minimum_onload=False", "save_setting=False")
+        Using form = ShowForm(Settings("secret", "updatetime=7", "save_setting=False"))
             Assert.Equal("ElleVel.NET 動態 IP 更新程式 v1.6", form.Text)
             Assert.Equal("home", form.host.Text)
             Assert.Equal("example.com", form.domain.Text)

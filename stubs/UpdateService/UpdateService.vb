@@ -15,7 +15,7 @@ Public Module UpdateService
     End Sub
 
     ' 開始在 127.0.0.1:port 上回應, accounts 為 domain -> password
-    Public Function Start(ByVal port As Integer, ByVal accounts As IDictionary(Of String, String)) As HttpListener
+    Public Sub Start(ByVal port As Integer, ByVal accounts As IDictionary(Of String, String))
         Dim listener As New HttpListener()
         listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
         listener.Start()
@@ -31,8 +31,7 @@ Public Module UpdateService
             End Sub)
         serving.IsBackground = True
         serving.Start()
-        Return listener
-    End Function
+    End Sub
 
     Private Function Answer(ByVal request As HttpListenerRequest, ByVal accounts As IDictionary(Of String, String)) As String
         Dim query As Specialized.NameValueCollection = request.QueryString
