@@ -141,7 +141,7 @@ Public Class CytaDex
             save_setting.CheckState = CheckState.Checked
             save_setting.Enabled = False
         Else
-            save_setting.Enabled = True
+            save_setting.Enabled = Not minimum_onload.Checked
         End If
     End Sub
 
@@ -150,7 +150,7 @@ Public Class CytaDex
             save_setting.CheckState = CheckState.Checked
             save_setting.Enabled = False
         Else
-            save_setting.Enabled = True
+            save_setting.Enabled = Not run_onload.Checked
         End If
     End Sub
 
@@ -159,7 +159,7 @@ Public Class CytaDex
 
         Dim server As String = INIClass.ReadIni(INIFILE, "settings", "server")
         If server = "" Then server = "https://dynamic.name-services.com"
-        Dim request As HttpWebRequest = HttpWebRequest.Create(server & "/interface.asp?Command=SetDNSHost&HostName=" & host.Text & "&Zone=" & domain.Text & "&DomainPassword=" & password.Text)
+        Dim request As HttpWebRequest = HttpWebRequest.Create(server & "/interface.asp?Command=SetDNSHost&HostName=" & Uri.EscapeDataString(host.Text) & "&Zone=" & Uri.EscapeDataString(domain.Text) & "&DomainPassword=" & Uri.EscapeDataString(password.Text))
 
         request.Timeout = 10000
         request.Method = "GET"
@@ -176,6 +176,7 @@ Public Class CytaDex
         If response IsNot Nothing Then
             Dim reader As StreamReader = New StreamReader(response.GetResponseStream, Encoding.Default)
             retText = reader.ReadToEnd()
+            response.Close()
         End If
 
         If retText.Contains("ErrCount=0") Then
@@ -232,6 +233,7 @@ Public Class CytaDex
 
     Private Sub changeNotifyIcon(ByVal success As Boolean)
         If My.Computer.FileSystem.FileExists(NotifyIcon_ok) And My.Computer.FileSystem.FileExists(NotifyIcon_fail) Then
+            Dim OldIcon As Icon = NotifyIcon1.Icon
             If success Then
                 Dim MyIcon As New Icon(NotifyIcon_ok)
                 NotifyIcon1.Icon = MyIcon
@@ -239,6 +241,7 @@ Public Class CytaDex
                 Dim MyIcon As New Icon(NotifyIcon_fail)
                 NotifyIcon1.Icon = MyIcon
             End If
+            If OldIcon IsNot Nothing Then OldIcon.Dispose()
         End If
     End Sub
 

@@ -3,7 +3,7 @@
 
 Module Helpers
     Public ReadOnly Ini As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "settings.ini")
-    ' stubs/ 的更新服務, 在空著的 loopback 埠上, 服務 example.com (密碼 secret)
+    ' stubs/ 的更新服務, 在空著的 loopback 埠上, 服務 example.com (密碼 secret) 與 example.net (密碼 p&ss #1+)
     Public ReadOnly Server As String = StartUpdateService()
 
     Private Function StartUpdateService() As String
@@ -11,7 +11,7 @@ Module Helpers
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
         probe.Stop()
-        Global.UpdateService.UpdateService.Start(port, New Dictionary(Of String, String) From {{"example.com", "secret"}})
+        Global.UpdateService.UpdateService.Start(port, New Dictionary(Of String, String) From {{"example.com", "secret"}, {"example.net", "p&ss #1+"}})
         Return "http://127.0.0.1:" & port
     End Function
 

@@ -14,6 +14,15 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
+    Public Sub APasswordWithQuerySignsIsSentWhole()
+        Using form = ShowForm(Settings("p&ss #1+"))
+            form.domain.Text = "example.net"
+            form.ButtonStart.PerformClick()
+            Assert.Contains("成功更新 home.example.net", form.LabelStatus.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AWrongPasswordShowsFailure()
         Using form = ShowForm(Settings("wrong"))
             form.ButtonStart.PerformClick()
