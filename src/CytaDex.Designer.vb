@@ -41,7 +41,7 @@ Partial Class CytaDex
         Me.ButtonMinimum = New System.Windows.Forms.Button()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.Label9 = New System.Windows.Forms.Label()
-        Me.TimerSlashLabelStatus = New System.Windows.Forms.Timer(Me.components)
+        Me.TimerFlashLabelStatus = New System.Windows.Forms.Timer(Me.components)
         Me.save_setting = New System.Windows.Forms.CheckBox()
         Me.run_onload = New System.Windows.Forms.CheckBox()
         Me.minimum_onload = New System.Windows.Forms.CheckBox()
@@ -236,9 +236,9 @@ Partial Class CytaDex
         Me.Label9.TabIndex = 18
         Me.Label9.Text = "."
         '
-        'TimerSlashLabelStatus
+        'TimerFlashLabelStatus
         '
-        Me.TimerSlashLabelStatus.Interval = 500
+        Me.TimerFlashLabelStatus.Interval = 500
         '
         'save_setting
         '
@@ -328,7 +328,7 @@ Partial Class CytaDex
     Friend WithEvents ButtonMinimum As System.Windows.Forms.Button
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents TimerSlashLabelStatus As System.Windows.Forms.Timer
+    Friend WithEvents TimerFlashLabelStatus As System.Windows.Forms.Timer
     Friend WithEvents save_setting As System.Windows.Forms.CheckBox
     Friend WithEvents run_onload As System.Windows.Forms.CheckBox
     Friend WithEvents minimum_onload As System.Windows.Forms.CheckBox

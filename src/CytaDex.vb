@@ -128,7 +128,7 @@ Public Class CytaDex
         Me.Close()
     End Sub
 
-    Private Sub TimerSlashLabelStatus_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerSlashLabelStatus.Tick
+    Private Sub TimerFlashLabelStatus_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerFlashLabelStatus.Tick
         If LabelStatus.Visible Then
             LabelStatus.Visible = False
         Else
@@ -189,7 +189,7 @@ Public Class CytaDex
             changeNotifyIcon(False)
         End If
 
-        TimerSlashLabelStatus.Enabled = False
+        TimerFlashLabelStatus.Enabled = False
     End Sub
 
     Private Sub update_title()
@@ -199,7 +199,7 @@ Public Class CytaDex
             title = CMDNAME & " (啟動中)"
         Else
             title = CMDNAME & " (暫停中)"
-            TimerSlashLabelStatus.Enabled = False
+            TimerFlashLabelStatus.Enabled = False
             LabelStatus.Text = ""
         End If
 
