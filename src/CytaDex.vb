@@ -235,11 +235,9 @@ Public Class CytaDex
         If My.Computer.FileSystem.FileExists(NotifyIcon_ok) And My.Computer.FileSystem.FileExists(NotifyIcon_fail) Then
             Dim OldIcon As Icon = NotifyIcon1.Icon
             If success Then
-                Dim MyIcon As New Icon(NotifyIcon_ok)
-                NotifyIcon1.Icon = MyIcon
+                NotifyIcon1.Icon = New Icon(NotifyIcon_ok)
             Else
-                Dim MyIcon As New Icon(NotifyIcon_fail)
-                NotifyIcon1.Icon = MyIcon
+                NotifyIcon1.Icon = New Icon(NotifyIcon_fail)
             End If
             If OldIcon IsNot Nothing Then OldIcon.Dispose()
         End If
@@ -272,10 +270,9 @@ Public Class CytaDex
             Dim des As New DESCryptoServiceProvider
             Dim len As Integer = pToDecrypt.Length / 2 - 1
             Dim inputByteArray(len) As Byte
-            Dim x As Integer, i As Integer
+            Dim x As Integer
             For x = 0 To len
-                i = Convert.ToInt32(pToDecrypt.Substring(x * 2, 2), 16)
-                inputByteArray(x) = CType(i, Byte)
+                inputByteArray(x) = Convert.ToByte(pToDecrypt.Substring(x * 2, 2), 16)
             Next
             des.Key = ASCIIEncoding.ASCII.GetBytes(sKey)
             des.IV = ASCIIEncoding.ASCII.GetBytes(sKey)
